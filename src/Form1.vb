@@ -72,8 +72,7 @@ Public Class Form1
         '-----------------------------------------------------------------
         Label1.Text = "kopiere: " & LCase("wizard.exe")
         ' From here on, files go to the temporary product folder, and WriteAllBytes overwrites
-        ' copies left from an earlier run. main starts this file as "Wizard.exe", which still
-        ' matches because Windows file names ignore case.
+        ' copies left from an earlier run. main starts this file under the same name, "wizard.exe".
         ProgressBar1.Value += 1
         Application.DoEvents()
         '----------

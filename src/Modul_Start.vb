@@ -122,7 +122,7 @@ Module Modul_Start
         Dim Pfad As String = ""
         Dim startInfo As New ProcessStartInfo
         '-----------------------------------------------------------------
-        startInfo.FileName = """" & PfadTmp & "\" & ProduktName & "\Wizard.exe" & """"
+        startInfo.FileName = PfadTmp & "\" & ProduktName & "\wizard.exe"
         startInfo.Arguments = ""
         startInfo.WindowStyle = ProcessWindowStyle.Normal
 

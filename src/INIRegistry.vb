@@ -1,0 +1,6 @@
+''' <summary>
+''' main only creates this class; it has no members that anything calls.
+''' </summary>
+Public Class INIRegistry
+
+End Class
