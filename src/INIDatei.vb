@@ -30,7 +30,8 @@ Public Class INIDatei
         Else
             Dim Index As Integer = SchluesselSuchen(Zeilen, Start, Ende, Schluessel)
             If Index >= 0 Then
-                Zeilen(Index) = Schluessel & "=" & Wert
+                ' Only the value is replaced; the key keeps its spelling in the file.
+                Zeilen(Index) = Left(Zeilen(Index), InStr(Zeilen(Index), "=")) & Wert
             Else
                 ' The new key goes after the last non-empty line of the section.
                 Do While Ende > Start + 1 AndAlso Trim(Zeilen(Ende - 1)) = ""
