@@ -17,12 +17,9 @@ Public Class INIDatei
     ' Writes the value under the key in the section. The file is created if missing (its folder
     ' is not), the section and the key are added where missing, and every other line stays.
     Public Sub WertSchreiben(ByVal Sektion As String, ByVal Schluessel As String, ByVal Wert As String)
-        Dim Zeilen As New List(Of String)
+        Dim Zeilen As List(Of String) = ZeilenLesen()
         Dim Ende As Integer
         '----------
-        If File.Exists(Pfad) Then
-            Zeilen.AddRange(File.ReadAllLines(Pfad, Encoding.Default))
-        End If
         Dim Start As Integer = SektionSuchen(Zeilen, Sektion, Ende)
         If Start < 0 Then
             Zeilen.Add("[" & Sektion & "]")
@@ -48,22 +45,29 @@ Public Class INIDatei
     ' cut to Groesse - 1 characters as a buffer of Groesse characters would hold.
     Public Function WertLesen(ByVal Sektion As String, ByVal Schluessel As String, ByVal Vorgabe As String, ByVal Groesse As Integer) As String
         Dim Ergebnis As String = Vorgabe
+        Dim Zeilen As List(Of String) = ZeilenLesen()
         Dim Ende As Integer
         '----------
-        If File.Exists(Pfad) Then
-            Dim Zeilen As New List(Of String)(File.ReadAllLines(Pfad, Encoding.Default))
-            Dim Start As Integer = SektionSuchen(Zeilen, Sektion, Ende)
-            If Start >= 0 Then
-                Dim Index As Integer = SchluesselSuchen(Zeilen, Start, Ende, Schluessel)
-                If Index >= 0 Then
-                    Ergebnis = Trim(Mid(Zeilen(Index), InStr(Zeilen(Index), "=") + 1))
-                End If
+        Dim Start As Integer = SektionSuchen(Zeilen, Sektion, Ende)
+        If Start >= 0 Then
+            Dim Index As Integer = SchluesselSuchen(Zeilen, Start, Ende, Schluessel)
+            If Index >= 0 Then
+                Ergebnis = Trim(Mid(Zeilen(Index), InStr(Zeilen(Index), "=") + 1))
             End If
         End If
         Return Left(Ergebnis, Math.Max(Groesse - 1, 0))
     End Function
 
     '**************************************************************************************
+    ' The file's lines; none when the file is missing.
+    Private Function ZeilenLesen() As List(Of String)
+        Dim Zeilen As New List(Of String)
+        If File.Exists(Pfad) Then
+            Zeilen.AddRange(File.ReadAllLines(Pfad, Encoding.Default))
+        End If
+        Return Zeilen
+    End Function
+
     ' Index of the section's header line, or -1; Ende gets the index of the next header (or the
     ' line count).
     Private Function SektionSuchen(ByVal Zeilen As List(Of String), ByVal Sektion As String, ByRef Ende As Integer) As Integer
