@@ -3,12 +3,18 @@ Imports System.Security.Principal
 
 Public Class Form1
 
+    Private Gestartet As Boolean
+
     ''' <summary>
     ''' All unpacking runs on the UI thread inside Activated. Closing the form at the end returns
     ''' control to ShowDialog in main, which then starts the wizard.
     ''' </summary>
     Private Sub Form1_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         '-----------------------------------------------------------------
+        ' Activated fires again when the user switches back to the form during a DoEvents call
+        ' below, so the steps run only on the first call.
+        If Gestartet Then Exit Sub
+        Gestartet = True
         Me.Visible = True
         ' 26 equals the number of "ProgressBar1.Value += 1" steps below: two system folder checks,
         ' 23 copied files and the final "starte Setup". A step added without raising this makes

@@ -98,7 +98,12 @@ Module Modul_Start
                     End If
                 End If
                 '--------------------------------------------------
+                ' A wizard that cannot be started is reported before the cleanup below.
+                Err.Clear()
                 aufrufen()
+                If Err.Number <> 0 Then
+                    MsgBox("Setup konnte nicht gestartet werden!" & vbCr & Err.Description, MsgBoxStyle.Information, "Information")
+                End If
                 '--------------------------------------------------
                 If Directory.Exists(PfadTmp & "\" & ProduktName) Then
                     ' Cleanup runs only if the main program was unpacked. Subfolders are deleted

@@ -39,4 +39,30 @@ Public Class SetupTests
         Assert.False(Directory.Exists(Path.Combine(Tmp, "Scribble")))
         Directory.Delete(Ordner, True)
     End Sub
+
+    ' Activated fires again when the user switches back to the form during a DoEvents call.
+    <Fact>
+    Public Sub FormRunsItsStepsOnceWhenActivatedAgainDuringThem()
+        Dim Ordner As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(Ordner)
+        Dim Modul As Type = GetType(Form1).Assembly.GetType("syrora.Setup.Modul_Start")
+        Modul.GetField("PfadTmp").SetValue(Nothing, Path.Combine(Ordner, "Tmp"))
+        Modul.GetField("PfadWindows").SetValue(Nothing, Path.Combine(Ordner, "Windows"))
+        Dim Formular As New Form1
+        Dim Aktivieren As Reflection.MethodInfo = GetType(System.Windows.Forms.Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim Label As System.Windows.Forms.Control = Formular.Controls("Label1")
+        Dim Fortschritt As System.Windows.Forms.ProgressBar = Formular.Controls("ProgressBar1")
+        Dim Wieder As Boolean = True
+        AddHandler Label.TextChanged, Sub()
+                                          If Wieder AndAlso Label.Text = "kopiere: wizard.exe" Then
+                                              Wieder = False
+                                              Aktivieren.Invoke(Formular, {EventArgs.Empty})
+                                          End If
+                                      End Sub
+
+        Aktivieren.Invoke(Formular, {EventArgs.Empty})
+
+        Assert.Equal(26, Fortschritt.Value)
+        Directory.Delete(Ordner, True)
+    End Sub
 End Class
