@@ -2,10 +2,10 @@ Imports System.IO
 Imports System.Text.RegularExpressions
 Imports Xunit
 
-' Runs the built setup as the README's start command does; needs root and a display with a
-' window manager (the README's test command gives both).
 Public Class SetupTests
 
+    ' Runs the built setup as the README's start command does; needs root and a display with a
+    ' window manager (the README's test command gives both).
     <Fact>
     Public Sub SetupUnpacksStartsTheWizardAndRemovesTheTemporaryFolder()
         Dim Ordner As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
